@@ -100,6 +100,8 @@ Public Class PageTests
         Assert.Contains("<input type=""submit"" name=""ApproveButton"" value=""Approve"" disabled=""disabled"" id=""ApproveButton"" />", html)
         Assert.Contains("<input type=""submit"" name=""DeclineButton"" value=""Decline"" id=""DeclineButton"" />", html)
         Assert.DoesNotContain("Hidden_", html)
+        html = Host.Fetch("HandshakeRequestID=7%22%20title=%22x", Nothing, status)
+        Assert.Contains("handshakerequestid=7&quot; title=&quot;x""", html)
     End Sub
 
     <Fact>

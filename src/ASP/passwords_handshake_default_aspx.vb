@@ -325,7 +325,7 @@ Namespace ASP
         Private Sub RenderRadCodeBlock2(writer As HtmlTextWriter, parameterContainer As Control)
             writer.Write(vbCrLf &
                 "                        <iframe id=""status_frame"" name=""status_frame"" width=""100%"" height=""310px"" src=""/passwords/handshake/inlinestatus.aspx?handshakerequestid=")
-            writer.Write(Request.QueryString("HandshakeRequestID"))
+            writer.Write(HttpUtility.HtmlAttributeEncode(Request.QueryString("HandshakeRequestID")))
             writer.Write(""" frameborder=""0"" scrolling=""no"" style=""background-color: White;""></iframe>" & vbCrLf &
                 "                    ")
         End Sub
